@@ -1,0 +1,3 @@
+Public Class SetF
+
+End Class
