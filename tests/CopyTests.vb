@@ -34,7 +34,7 @@ Public Class CopyTests
     <Fact>
     Public Sub AnEmptySingleFolderNameIsRefused()
         Dim form = OpenForm()
-        form.CLB1.Items.Add("a.dxf" & vbTab & vbTab & Path.GetDirectoryName(MakeFile("a.dxf")))
+        form.CLB1.Items.Add(Item(MakeFile("a.dxf")))
         form.TextBox1.Text = " "
 
         Click(form.Button1)
@@ -51,7 +51,7 @@ Public Class CopyTests
         MakeFile("single\A-1_rev2.dxf", "longest")
         MakeFile("single\A-1_rev2_long.pdf", "other kind")
         Dim form = OpenForm()
-        form.CLB1.Items.Add("A-1.dwg" & vbTab & vbTab & Path.GetDirectoryName(drawing))
+        form.CLB1.Items.Add(Item(drawing))
         form.TextBox1.Text = Path.Combine(Work, "single")
         form.ComboBox2.Text = "DXF複写"
 
@@ -68,8 +68,8 @@ Public Class CopyTests
         Dim missing = MakeFile("src\C-3.dwg")
         MakeFile("single\A-1.pdf")
         Dim form = OpenForm()
-        form.CLB1.Items.Add("A-1.dwg" & vbTab & vbTab & Path.GetDirectoryName(found))
-        form.CLB1.Items.Add("C-3.dwg" & vbTab & vbTab & Path.GetDirectoryName(missing))
+        form.CLB1.Items.Add(Item(found))
+        form.CLB1.Items.Add(Item(missing))
         form.TextBox1.Text = Path.Combine(Work, "single")
 
         Click(form.Button4)

@@ -45,6 +45,11 @@ Public MustInherit Class FormTest
         Return full
     End Function
 
+    ''' <summary>The list item of a file, in the layout the form writes: name, two tabs, folder.</summary>
+    Protected Function Item(full As String) As String
+        Return Path.GetFileName(full) & vbTab & vbTab & Path.GetDirectoryName(full)
+    End Function
+
     ''' <summary>
     ''' Clicks the button while a timer answers each dialog it opens: a file or folder dialog gets
     ''' the answer and is accepted, a message box is recorded in Messages and closed.

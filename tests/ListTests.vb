@@ -5,10 +5,6 @@ Imports Xunit
 Public Class ListTests
     Inherits FormTest
 
-    Private Function Item(full As String) As String
-        Return Path.GetFileName(full) & vbTab & vbTab & Path.GetDirectoryName(full)
-    End Function
-
     <Fact>
     Public Sub FolderFilterAddsTheKindThatComboBox1NamesWithSubfolders()
         Dim dxf = MakeFile("a.dxf")
