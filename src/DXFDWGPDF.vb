@@ -202,10 +202,10 @@ Public Class DXFDWGPDF
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
-        ' The loop runs backwards because each removal shrinks CheckedItems. Going forwards would
+        ' The loop runs backwards because each removal shrinks CheckedIndices. Going forwards would
         ' skip items or run past the end.
         For i As Integer = (CLB1.CheckedItems.Count - 1) To 0 Step -1
-            CLB1.Items.Remove(CLB1.CheckedItems.Item(i))
+            CLB1.Items.RemoveAt(CLB1.CheckedIndices.Item(i))
         Next i
     End Sub
 
@@ -264,13 +264,14 @@ Public Class DXFDWGPDF
             flg = File.Exists(fnam2)
 
             ' AutoCAD reads each script line as the answer to the current prompt. One missing or
-            ' extra line shifts every later answer.
+            ' extra line shifts every later answer. A space also ends an answer, so the paths are
+            ' written in double quotes.
             sw.WriteLine("_OPEN")
-            sw.WriteLine(fnam)
+            sw.WriteLine("""" & fnam & """")
             sw.WriteLine("ZOOM")
             sw.WriteLine("E")
             sw.WriteLine("_QSAVE")
-            sw.WriteLine(fnam2)
+            sw.WriteLine("""" & fnam2 & """")
             ' The overwrite prompt appears only when the target file already exists, so "Y" is
             ' written only then.
             If flg Then
@@ -332,16 +333,16 @@ Public Class DXFDWGPDF
             flg = File.Exists(fnam2)
 
             sw.WriteLine("_OPEN")
-            sw.WriteLine(fnam)
-            ' The lines after _DXFOUT answer its prompts in order. "Y" follows only when the DXF
-            ' already exists.
+            sw.WriteLine("""" & fnam & """")
+            ' The lines after _DXFOUT answer its prompts in order: the file name, "Y" to the
+            ' overwrite prompt only when the DXF already exists, then the version.
             sw.WriteLine("_DXFOUT")
-            sw.WriteLine(fnam2)
-            sw.WriteLine("V")
-            sw.WriteLine("")
+            sw.WriteLine("""" & fnam2 & """")
             If flg Then
                 sw.WriteLine("Y")
             End If
+            sw.WriteLine("V")
+            sw.WriteLine("")
             sw.WriteLine("CLOSE")
             fcount = fcount + 1
             Application.DoEvents()
@@ -389,7 +390,7 @@ Public Class DXFDWGPDF
                 AppActivate("AUTOCAD")
                 Application.DoEvents()
                 ' SendKeys types into whatever window has focus at that moment.
-                SendKeys.SendWait(ChrW(3) & ChrW(3) & "filedia 0" & vbCr & "_script" & vbCr & fn & vbCr)
+                SendKeys.SendWait(ChrW(3) & ChrW(3) & "filedia 0" & vbCr & "_script" & vbCr & """" & fn & """" & vbCr)
                 ' Without the quit option this returns right after sending the keys, with no
                 ' completion message.
                 If Not SetF.CheckBox1.Checked Then
@@ -477,16 +478,19 @@ Public Class DXFDWGPDF
             End If
             '一行ずつ読み込む
             CLB1.BeginUpdate()
-            Do While sr.Peek() >= 0
-                '読込データ
-                Dim Data As String = sr.ReadLine
-                ' Each line is taken as a full path. A blank line makes GetDirectoryName throw,
-                ' and a bare file name gives an empty folder part.
-                CLB1.Items.Add(IO.Path.GetFileName(Data) & vbTab & vbTab & IO.Path.GetDirectoryName(Data))
-                Application.DoEvents()
-            Loop
-            sr.Close()
-            CLB1.EndUpdate()        '表示制御解除
+            Try
+                Do While sr.Peek() >= 0
+                    '読込データ
+                    Dim Data As String = sr.ReadLine
+                    ' Each line is taken as a full path. A blank line makes GetDirectoryName throw,
+                    ' and a bare file name gives an empty folder part.
+                    CLB1.Items.Add(IO.Path.GetFileName(Data) & vbTab & vbTab & IO.Path.GetDirectoryName(Data))
+                    Application.DoEvents()
+                Loop
+            Finally
+                sr.Close()
+                CLB1.EndUpdate()        '表示制御解除
+            End Try
             Label1.Text = "選択データ " & CLB1.Items.Count.ToString & " 枚"
         End If
 
