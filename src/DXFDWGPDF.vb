@@ -202,7 +202,7 @@ Public Class DXFDWGPDF
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
-        ' The loop runs backwards because each removal shrinks CheckedIndices. Going forwards would
+        ' The loop runs backwards because each removal shrinks CheckedItems. Going forwards would
         ' skip items or run past the end.
         For i As Integer = (CLB1.CheckedItems.Count - 1) To 0 Step -1
             CLB1.Items.RemoveAt(CLB1.CheckedIndices.Item(i))
