@@ -378,7 +378,6 @@ Public Class DXFDWGPDF
             Exit Sub
         End If
         ''ProcessStartInfoオブジェクトを作成する
-        Dim com As System.Diagnostics.Process
         Dim p As System.Diagnostics.Process
         Dim psi As System.Diagnostics.ProcessStartInfo
         '現在のプロセス時を取得
@@ -412,7 +411,7 @@ Public Class DXFDWGPDF
                     psi.CreateNoWindow = True
 
                     'アプリケーションを実行する
-                    com = System.Diagnostics.Process.Start(psi)
+                    System.Diagnostics.Process.Start(psi)
                 Else
                     MsgBox(CStr(num) & "件　終了しました")
                 End If
@@ -469,7 +468,6 @@ Public Class DXFDWGPDF
             ' This reads with the system default code page, while the save button writes
             ' Shift_JIS. A saved list reads back intact only where the two agree.
             Dim sr As System.IO.StreamReader = New System.IO.StreamReader(ofd.FileName, System.Text.Encoding.Default)
-            Dim s As String = String.Empty
 
             If Me.ComboBox1.Text.IndexOf("DXF") > -1 Then
                 dmode = 1
@@ -630,10 +628,9 @@ Public Class DXFDWGPDF
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub Button4_Click_1(sender As System.Object, e As System.EventArgs) Handles Button4.Click
-        ' Only indices 1 to i are filled. Index 0 stays Nothing, and the arrays hold at most
+        ' Only indices 1 to i are filled. Index 0 stays Nothing, and the array holds at most
         ' 100000 names.
         Dim sortArray(100000) As String
-        Dim fstatusArray(100000) As Boolean
         '出力ファイルのフルパス名
         Dim outname As String
         Dim dmode As Integer        '単一フォルダー内の対象ファイルの拡張子
