@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>Jobs 8 to 10: the single folder, and the copies between it and the listed files' folders.</summary>
+''' <summary>The single folder, and the copies between it and the listed files' folders.</summary>
 Public Class CopyTests
     Inherits FormTest
 

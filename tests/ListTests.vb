@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>Jobs 3 to 7: the list of drawings, built from a folder or a text file, saved and pruned.</summary>
+''' <summary>The list of drawings, built from a folder or a text file, saved and pruned.</summary>
 Public Class ListTests
     Inherits FormTest
 

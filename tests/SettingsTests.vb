@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Xunit
 
-''' <summary>Jobs 1 and 2: the start, and the settings kept from one start to the next.</summary>
+''' <summary>The start, and the settings kept from one start to the next.</summary>
 Public Class SettingsTests
     Inherits FormTest
 
